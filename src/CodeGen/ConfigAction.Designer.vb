@@ -1,4 +1,5 @@
 Namespace CodeGen
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 <Global.System.ComponentModel.ToolboxItem(False)> _
 Partial Class ConfigAction
     Inherits System.Windows.Forms.UserControl

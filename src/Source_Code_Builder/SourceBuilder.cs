@@ -60,12 +60,11 @@ namespace Source_Code_Builder {
 
          for (i = 0; i < source_des.Length; i++) {
             // The description wraps whenever the running position is a multiple of width. The
-            // character at that position is replaced by the line break and is not written.
+            // character at that position starts the next line.
             mod = (i + header_seg_size) % width;
             if (mod == 0)
                header_line += " // \r\n" + "//" + new string ('\x20', header_seg_size);
-            else
-               header_line += source_des[i];
+            header_line += source_des[i];
          }
 
          header_line += "// \r\n";
