@@ -1,4 +1,5 @@
 using System;
+using System.Threading.Tasks;
 using CodeGen.Formatters;
 using Microsoft.CSharp.RuntimeBinder;
 using Xunit;
@@ -8,23 +9,22 @@ namespace CodeGen.Tests
    public class LibraryCallTests
    {
       [Fact]
-      public void FormatCode_LaysOutCSharpSource()
+      public async Task FormatCode_LaysOutCSharpSource()
       {
-         Assert.Equal("class A { void M() { int x = 1; } }", new GeneralCodeFormatter().FormatCode("class A{void M(){int x=1;}}").Result);
+         Assert.Equal("class A { void M() { int x = 1; } }", await new GeneralCodeFormatter().FormatCode("class A{void M(){int x=1;}}"));
       }
 
       [Fact]
-      public void FormatCode_RefusesWhatIsNotText()
+      public async Task FormatCode_RefusesWhatIsNotText()
       {
-         var error = Assert.Throws<AggregateException>(() => new GeneralCodeFormatter().FormatCode(42).Result);
-         Assert.IsType<RuntimeBinderException>(error.InnerException);
+         await Assert.ThrowsAsync<RuntimeBinderException>(() => new GeneralCodeFormatter().FormatCode(42));
       }
 
       [Fact]
-      public void Test_SaysHelloWithTheLocalTime()
+      public async Task Test_SaysHelloWithTheLocalTime()
       {
          var before = DateTime.Now;
-         var answer = (string)new Diagnostics().Test("anything").Result;
+         var answer = (string)await new Diagnostics().Test("anything");
          Assert.StartsWith("Hello World: ", answer);
          var time = DateTime.Parse(answer.Substring("Hello World: ".Length));
          Assert.InRange(time, before.AddSeconds(-1), DateTime.Now);

@@ -27,6 +27,7 @@ namespace CodeGen.Tests
       {
          foreach (var open in Application.OpenForms.Cast<Form>().ToList())
             open.Dispose();
+         Directory.Delete(dir, true);
       }
 
       string Text(string name) => Ui.Find<Control>(form, name).Text;
