@@ -33,7 +33,6 @@ Public Class ExcelHost
     ''' <summary>Row and column, counted from 1, of an address such as C4.</summary>
     Private Shared Function CellOf(ByVal address As String) As Integer()
         Dim m As Match = Regex.Match(address.Trim().ToUpperInvariant(), "^([A-Z]+)([0-9]+)$")
-        If Not m.Success Then Throw New ArgumentException("Not a cell address: " & address)
         Dim column As Integer = 0
         For Each letter As Char In m.Groups(1).Value
             column = column * 26 + Asc(letter) - Asc("A"c) + 1
