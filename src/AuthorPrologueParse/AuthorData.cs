@@ -61,11 +61,11 @@ namespace AuthorPrologueParse {
          a += "Author  :" + "\t" + Name   + ", " + Info;
          // The tab and spaces put phone and email under the author value on the line above.
          e += "\t        "  + Phone + ", " + Email;
-         // The padding grows with the text length minus 5, so the closing "//" does not line up
-         // across lines; a line 20 characters long gets 15 spaces.
-         string formatted_prologue = l + new string(' ', l.Length-5) + "//\r\n" + 
-                                     p + new string(' ', p.Length-5) + "//\r\n" + 
-                                     a + new string(' ', a.Length-5) + "//\r\n" + 
+         // Each line is padded so that its closing "//" ends at column width; a longer line keeps
+         // its text and the "//" follows it.
+         string formatted_prologue = l.PadRight(width-2) + "//\r\n" + 
+                                     p.PadRight(width-2) + "//\r\n" + 
+                                     a.PadRight(width-2) + "//\r\n" + 
                                      e;
 
          return formatted_prologue;

@@ -58,33 +58,36 @@ namespace AuthorPrologueParse {
          AuthorData author_data = new AuthorData();
 
          // Elements are matched by name at any depth, and when an element appears twice the last
-         // value wins.
-         while (reader.Read ()) {
-            if (reader.NodeType == XmlNodeType.Element) {
-               switch (reader.Name) {
-                     case "name":
-                        // ReadString returns the text of the element and moves the reader past it.
-                        author_data.Name = reader.ReadString ();
-                        break;
-                     case "phone":
-                        author_data.Phone = reader.ReadString ();
-                        break;
-                     case "email":
-                        author_data.Email = reader.ReadString ();
-                        break;
-                     case "info":
-                        author_data.Info = reader.ReadString ();
-                        break;
-                     case "plat":
-                        author_data.Plat = reader.ReadString ();
-                        break;
-                     case "lang":
-                        author_data.Language = reader.ReadString ();
-                        break;
+         // value wins. The reader is closed even when a malformed file stops the reading.
+         try {
+            while (reader.Read ()) {
+               if (reader.NodeType == XmlNodeType.Element) {
+                  switch (reader.Name) {
+                        case "name":
+                           // ReadString returns the text of the element and moves the reader past it.
+                           author_data.Name = reader.ReadString ();
+                           break;
+                        case "phone":
+                           author_data.Phone = reader.ReadString ();
+                           break;
+                        case "email":
+                           author_data.Email = reader.ReadString ();
+                           break;
+                        case "info":
+                           author_data.Info = reader.ReadString ();
+                           break;
+                        case "plat":
+                           author_data.Plat = reader.ReadString ();
+                           break;
+                        case "lang":
+                           author_data.Language = reader.ReadString ();
+                           break;
+                  }
                }
             }
+         } finally {
+            reader.Close();
          }
-         reader.Close();
          // Fields whose elements are absent stay null and show up as empty text in the prologue.
          return author_data;
       }
