@@ -61,9 +61,8 @@ namespace GuiApp {
          save_file.FileName = current_file;
          if (save_file.ShowDialog () == DialogResult.OK) {
             StreamWriter writer = new StreamWriter (current_file, false);
-            // WriteLine appends a line break, so each save adds one more trailing newline to the
-            // file.
-            writer.WriteLine (textBox1.Text);
+            // The text is written as it stands, so a save adds nothing to the file.
+            writer.Write (textBox1.Text);
             writer.Close ();
             dirty = false;
          }

@@ -152,7 +152,7 @@ namespace CodeGen.Tests
          Assert.Equal("class Edit {}", text.Text);
          text.Text = "class Edited {}";
          Ui.Click(viewer, "button1", file);
-         Assert.Equal("class Edited {}" + Environment.NewLine, File.ReadAllText(file));
+         Assert.Equal("class Edited {}", File.ReadAllText(file));
          Assert.Equal(dir, Environment.CurrentDirectory);
       }
 
