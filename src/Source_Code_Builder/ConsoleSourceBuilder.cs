@@ -25,6 +25,7 @@ namespace Source_Code_Builder {
          // which are given a folder.
          s_reader = new System.IO.StreamReader (source_path);
          string template = s_reader.ReadToEnd ();
+         s_reader.Close ();
 
          template = template.Replace ("[[console_file]]", File_Name);
          template = template.Replace ("[[console_class]]", Class_Name);
@@ -34,10 +35,11 @@ namespace Source_Code_Builder {
          s_writer = new System.IO.StreamWriter (destination_path, false);
          prologue_header += template;
 
-         s_writer.Write (prologue_header);
-
-         s_reader.Close ();
-         s_writer.Close ();
+         try {
+            s_writer.Write (prologue_header);
+         } finally {
+            s_writer.Close ();
+         }
       }
    }
 }

@@ -22,6 +22,7 @@ namespace Source_Code_Builder {
 
          s_reader = new System.IO.StreamReader (source_path);
          string template = s_reader.ReadToEnd ();
+         s_reader.Close ();
 
          // Replace swaps every occurrence, so a placeholder used several times in the template is
          // filled in everywhere.
@@ -33,10 +34,11 @@ namespace Source_Code_Builder {
          s_writer = new System.IO.StreamWriter (destination_path, false);
          prologue_header += template;
 
-         s_writer.Write (prologue_header);
-
-         s_reader.Close ();
-         s_writer.Close ();
+         try {
+            s_writer.Write (prologue_header);
+         } finally {
+            s_writer.Close ();
+         }
       }
    }
 }

@@ -22,6 +22,7 @@ namespace Source_Code_Builder {
          // source_path names the template file directly.
          s_reader = new System.IO.StreamReader (source_path);
          string template = s_reader.ReadToEnd ();
+         s_reader.Close ();
          
          template = template.Replace ("[[library_file]]", File_Name);
          template = template.Replace ("[[library_class]]", Class_Name);
@@ -31,10 +32,11 @@ namespace Source_Code_Builder {
          s_writer = new System.IO.StreamWriter (destination_path, false);
          prologue_header += template;
 
-         s_writer.Write (prologue_header);
-
-         s_reader.Close ();
-         s_writer.Close ();
+         try {
+            s_writer.Write (prologue_header);
+         } finally {
+            s_writer.Close ();
+         }
       }
 
    }
