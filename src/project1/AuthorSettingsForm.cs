@@ -48,13 +48,13 @@ namespace project1
 		protected bool Validate_Input_Selected()
 		{
 			
-			// Lengths are checked on the raw text, before the trimming done in save_button_Click.
-			if( name_textbox.Text.Length > 0 &&
-				info_richtextbox.Text.Length > 0 &&
-				plat_textbox.Text.Length >0 &&
-				lang_textbox.Text.Length > 0 &&
-				phone_textbox.Text.Length > 0 &&
-				email_textbox.Text.Length > 0  )
+			// Lengths are checked on the trimmed text, as save_button_Click saves it.
+			if( name_textbox.Text.Trim().Length > 0 &&
+				info_richtextbox.Text.Trim().Length > 0 &&
+				plat_textbox.Text.Trim().Length >0 &&
+				lang_textbox.Text.Trim().Length > 0 &&
+				phone_textbox.Text.Trim().Length > 0 &&
+				email_textbox.Text.Trim().Length > 0  )
 			{
 				//  Check for phone number: only digits, spaces, parentheses and dashes
 				for(int i = 0; i < phone_textbox.Text.Length; i++) 
