@@ -20,6 +20,7 @@ namespace Project_Builder {
          s_reader = new System.IO.StreamReader (source_path + "interface_project_template.csproj");
 
          string template = s_reader.ReadToEnd ();
+         s_reader.Close ();
 
          template = template.Replace ("[[assembly_name]]", Assembly_Name);
          template = template.Replace ("[[root_name_space]]", Root_Name_Space);
@@ -31,10 +32,11 @@ namespace Project_Builder {
          // The output name comes from File_Name, not Assembly_Name, and an existing file is
          // replaced.
          s_writer = new System.IO.StreamWriter (destination_path + File_Name + ".csproj", false);
-         s_writer.Write (template);
-
-         s_reader.Close ();
-         s_writer.Close ();
+         try {
+            s_writer.Write (template);
+         } finally {
+            s_writer.Close ();
+         }
       }
    }
 }

@@ -20,6 +20,7 @@ namespace Project_Builder {
          // end with a directory separator; the same holds for destination_path below.
          s_reader = new System.IO.StreamReader (source_path + "library_project_template.csproj");
          string template = s_reader.ReadToEnd ();
+         s_reader.Close ();
 
          template = template.Replace ("[[assembly_name]]", Assembly_Name);
          template = template.Replace ("[[root_name_space]]", Root_Name_Space);
@@ -32,10 +33,11 @@ namespace Project_Builder {
          // Append is false, so any existing project file with this name is truncated and
          // rewritten.
          s_writer = new System.IO.StreamWriter (destination_path + File_Name + ".csproj", false);
-         s_writer.Write (template);
-
-         s_reader.Close ();
-         s_writer.Close ();
+         try {
+            s_writer.Write (template);
+         } finally {
+            s_writer.Close ();
+         }
       }
 
    }

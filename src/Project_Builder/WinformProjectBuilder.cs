@@ -22,6 +22,7 @@ namespace Project_Builder {
       public override void Generate_Project_File (string destination_path) {
          s_reader = new System.IO.StreamReader (source_path + "winform_project_template.csproj");
          string template = s_reader.ReadToEnd ();
+         s_reader.Close ();
 
          string includes = "";
          // With an empty list the placeholder is replaced by an empty string, so the template
@@ -51,10 +52,11 @@ namespace Project_Builder {
          System.IO.File.Copy (source_path + "winform_template.resx", destination_path + File_Name + ".resx", true);
 
          s_writer = new System.IO.StreamWriter (destination_path + File_Name + ".csproj", false);
-         s_writer.Write (template);
-
-         s_reader.Close ();
-         s_writer.Close ();
+         try {
+            s_writer.Write (template);
+         } finally {
+            s_writer.Close ();
+         }
       }
    }
 }

@@ -103,6 +103,7 @@ namespace Project_Builder
 
 			s_reader = new StreamReader(source_path + "console_project_template.csproj");
 			my_source = s_reader.ReadToEnd();
+			s_reader.Close();
 
 			// The first Replace changes every "[[file_name]]" to the assembly name, so the later
 			// File_Name replace has nothing left to match. Both values are the same as set from
@@ -119,12 +120,14 @@ namespace Project_Builder
 			File.Copy(source_path_copy + "App.ico", destination_path + "App.ico", true);
 
 			s_writer = new StreamWriter(destination_path + File_Name + ".csproj");
-			s_writer.Write(my_source);
-
-            // The reader stays open until the end, so an exception in the replaces or copies
-            // leaves both streams unclosed.
-            s_reader.Close();
-            s_writer.Close();
+			try
+			{
+				s_writer.Write(my_source);
+			}
+			finally
+			{
+				s_writer.Close();
+			}
 		}
 	}
 }
