@@ -41,12 +41,12 @@ namespace GuiApp {
       /// Copies the contents of the given file into the text box for display.
       /// </summary>
       private void Stream_File () {
-         StreamReader writer = new StreamReader (current_file);
+         StreamReader reader = new StreamReader (current_file);
          // Assigning Text raises TextChanged, which sets dirty; the next line clears it again so a
          // freshly loaded file is not seen as edited.
-         textBox1.Text = writer.ReadToEnd ();
+         textBox1.Text = reader.ReadToEnd ();
          dirty = false;
-         writer.Close ();
+         reader.Close ();
       }
 
       /// <summary>
