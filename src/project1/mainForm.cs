@@ -45,7 +45,7 @@ namespace project1
 		private ArrayList library_list_classname;
 		private bool clicked;
 		private bool is_lib_proj;
-        private Button textbox_modify_source;
+        private Button button_modify_source;
         private OpenFileDialog openFileDialog1;
         private ListBox allfiles_listbox;
         private Label label1;
@@ -131,7 +131,7 @@ namespace project1
             this.quit_button = new System.Windows.Forms.Button();
             this.libfiles_listbox = new System.Windows.Forms.ListBox();
             this.projinfo_groupbox = new System.Windows.Forms.GroupBox();
-            this.textbox_modify_source = new System.Windows.Forms.Button();
+            this.button_modify_source = new System.Windows.Forms.Button();
             this.button_path = new System.Windows.Forms.Button();
             this.module_descr_richTextBox = new System.Windows.Forms.RichTextBox();
             this.label_module_description = new System.Windows.Forms.Label();
@@ -248,7 +248,7 @@ namespace project1
             // 
             // projinfo_groupbox
             // 
-            this.projinfo_groupbox.Controls.Add(this.textbox_modify_source);
+            this.projinfo_groupbox.Controls.Add(this.button_modify_source);
             this.projinfo_groupbox.Controls.Add(this.button_path);
             this.projinfo_groupbox.Controls.Add(this.module_descr_richTextBox);
             this.projinfo_groupbox.Controls.Add(this.label_module_description);
@@ -269,14 +269,14 @@ namespace project1
             this.projinfo_groupbox.TabStop = false;
             this.projinfo_groupbox.Text = "Project Info:";
             // 
-            // textbox_modify_source
+            // button_modify_source
             // 
-            this.textbox_modify_source.Location = new System.Drawing.Point(264, 296);
-            this.textbox_modify_source.Name = "textbox_modify_source";
-            this.textbox_modify_source.Size = new System.Drawing.Size(168, 32);
-            this.textbox_modify_source.TabIndex = 38;
-            this.textbox_modify_source.Text = "Modify Source Code File";
-            this.textbox_modify_source.Click += new System.EventHandler(this.textbox_modify_source_Click);
+            this.button_modify_source.Location = new System.Drawing.Point(264, 296);
+            this.button_modify_source.Name = "button_modify_source";
+            this.button_modify_source.Size = new System.Drawing.Size(168, 32);
+            this.button_modify_source.TabIndex = 38;
+            this.button_modify_source.Text = "Modify Source Code File";
+            this.button_modify_source.Click += new System.EventHandler(this.button_modify_source_Click);
             // 
             // button_path
             // 
@@ -630,7 +630,7 @@ namespace project1
 			}
 		}
 
-        private void textbox_modify_source_Click(object sender, EventArgs e)
+        private void button_modify_source_Click(object sender, EventArgs e)
         {
             openFileDialog1 = new OpenFileDialog();
 

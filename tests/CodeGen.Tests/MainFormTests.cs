@@ -145,7 +145,7 @@ namespace CodeGen.Tests
          var file = Path.Combine(output, "Edit.cs");
          File.WriteAllText(file, "class Edit {}");
          Fill(-1, "Edit", "Edit", "Edit");
-         Ui.Click(form, "textbox_modify_source", file);
+         Ui.Click(form, "button_modify_source", file);
 
          var viewer = Application.OpenForms.OfType<source_viewer>().Single();
          var text = Ui.Find<TextBox>(viewer, "textBox1");
