@@ -99,7 +99,6 @@ namespace Project_Builder
 		public override void Generate_Project_File(string destination_path)
 		{
 			string my_source;
-			string source_path_copy = source_path;
 
 			s_reader = new StreamReader(source_path + "console_project_template.csproj");
 			my_source = s_reader.ReadToEnd();
@@ -116,8 +115,8 @@ namespace Project_Builder
 
 			// The overwrite flag replaces AssemblyInfo.cs and App.ico already in the destination,
 			// so several projects in one folder share the last copies.
-			File.Copy(source_path_copy + "AssemblyInfo.cs", destination_path + "AssemblyInfo.cs", true);
-			File.Copy(source_path_copy + "App.ico", destination_path + "App.ico", true);
+			File.Copy(source_path + "AssemblyInfo.cs", destination_path + "AssemblyInfo.cs", true);
+			File.Copy(source_path + "App.ico", destination_path + "App.ico", true);
 
 			s_writer = new StreamWriter(destination_path + File_Name + ".csproj");
 			try
