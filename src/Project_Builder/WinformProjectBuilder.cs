@@ -29,7 +29,6 @@ namespace Project_Builder {
          // still loses its marker.
          if (lib_list.Count > 0) 
          {
-            includes += "";
             // Each entry becomes a File element whose RelPath is the entry plus ".cs"; entries
             // must therefore be bare names without an extension.
             foreach (string lib in lib_list)
