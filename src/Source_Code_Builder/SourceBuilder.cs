@@ -63,7 +63,7 @@ namespace Source_Code_Builder {
             // character at that position starts the next line.
             mod = (i + header_seg_size) % width;
             if (mod == 0)
-               header_line += " // \r\n" + "//" + new string ('\x20', header_seg_size);
+               header_line += " // \r\n" + "//" + new string (' ', header_seg_size);
             header_line += source_des[i];
          }
 
