@@ -71,11 +71,10 @@ namespace Source_Code_Builder {
 
          // Parse the XML file containing the default author settings.
          AuthorPrologueParse.XmlParser data_parser = new AuthorPrologueParse.XmlParser (XML_Author_Prologue);
-         AuthorPrologueParse.AuthorData   author_credits = new AuthorPrologueParse.AuthorData();
       
          // The settings file is parsed again for every generated source file, so changes to it
          // take effect on the next generation.
-         author_credits = data_parser.read();
+         AuthorPrologueParse.AuthorData author_credits = data_parser.read();
       
          string author_prologue = author_credits.Formatted_Author_Prologue (width);
 
